@@ -31,7 +31,7 @@ Public Class Form1
                 ' Files are numbered from 1 in transfer order, so the first page becomes "1.pc".
                 ' The content is JPEG despite the extension. The "tarama" folder must already
                 ' exist, because Save does not create it and throws otherwise.
-                PictureBox1.Image.Save(Application.StartupPath & "\tarama\" & s + 1 & ".pc", System.Drawing.Imaging.ImageFormat.Jpeg)
+                PictureBox1.Image.Save(IO.Path.Combine(Application.StartupPath, "tarama", s + 1 & ".pc"), System.Drawing.Imaging.ImageFormat.Jpeg)
             Next
             ' Closing after the last save ends the run, so the form never waits for further input.
             Me.Close()

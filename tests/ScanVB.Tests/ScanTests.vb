@@ -46,9 +46,36 @@ Public Class ScanTests
         Return IO.Directory.GetFiles(root, "*.pc", IO.SearchOption.AllDirectories)
     End Function
 
+    ' Each page that is written must be a JPEG of the size of the feeder's page at the same place.
+    Private Sub AssertPages(ParamArray sizes As Size())
+        Assert.Equal(Enumerable.Range(1, sizes.Length).Select(Function(n) IO.Path.Combine(tarama, n & ".pc")), PagesWritten().OrderBy(Function(f) f.Length).ThenBy(Function(f) f))
+        For i = 0 To sizes.Length - 1
+            Using page = Image.FromFile(IO.Path.Combine(tarama, i + 1 & ".pc"))
+                Assert.Equal(Imaging.ImageFormat.Jpeg, page.RawFormat)
+                Assert.Equal(sizes(i), page.Size)
+            End Using
+        Next
+    End Sub
+
     <Fact>
-    Public Sub StartScansTheFeederAndEnds()
-        Start("ScanVB.exe", Feed(New Size(300, 200), New Size(120, 340), New Size(64, 48)))
+    Public Sub StartScansTheFeederIntoTaramaAndEnds()
+        Dim sizes = {New Size(300, 200), New Size(120, 340), New Size(64, 48)}
+        Start("ScanVB.exe", Feed(sizes))
+        AssertPages(sizes)
+    End Sub
+
+    <Fact>
+    Public Sub SecStartsASecondScanOfTheChosenScanner()
+        Dim sizes = {New Size(300, 200), New Size(64, 48)}
+        Start("ScanVB.Tests.exe", Feed(sizes), "sec")
+        AssertPages(sizes.Concat(sizes).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub MissingTaramaFolderShowsTheErrorAndWritesNoPage()
+        IO.Directory.Delete(tarama)
+        Assert.NotEmpty(Start("ScanVB.Tests.exe", Feed(New Size(300, 200))).Trim())
+        Assert.Empty(PagesWritten())
     End Sub
 
     <Fact>
