@@ -26,6 +26,7 @@ Public Class Form1
 
     Private Sub twain_ScanningComplete(ByVal sender As Object, ByVal e As TwainDotNet.ScanningCompleteEventArgs) Handles twain.ScanningComplete
         Try
+            If e.Exception IsNot Nothing Then Throw e.Exception
             For s = 0 To images.Count - 1
                 PictureBox1.Image = images.Item(s)
                 ' Files are numbered from 1 in transfer order, so the first page becomes "1.pc".

@@ -31,11 +31,17 @@ Public Class Twain
         If feeder = "" Then Throw New TwainException("No scanner is attached: no TWAIN source is selected.")
         Dim pages = IO.Directory.GetFiles(feeder)
         Array.Sort(pages, StringComparer.Ordinal)
+        ' A page that can't be read stands for a transfer error: the scan ends with it.
         messageHook.Form.BeginInvoke(Sub()
-                                         For Each page In pages
-                                             RaiseEvent TransferImage(Me, New TransferImageEventArgs(New Bitmap(page)))
-                                         Next
-                                         RaiseEvent ScanningComplete(Me, New ScanningCompleteEventArgs())
+                                         Try
+                                             For Each page In pages
+                                                 RaiseEvent TransferImage(Me, New TransferImageEventArgs(New Bitmap(page)))
+                                             Next
+                                         Catch ex As Exception
+                                             RaiseEvent ScanningComplete(Me, New ScanningCompleteEventArgs(ex))
+                                             Return
+                                         End Try
+                                         RaiseEvent ScanningComplete(Me, New ScanningCompleteEventArgs(Nothing))
                                      End Sub)
     End Sub
 End Class
@@ -69,6 +75,12 @@ End Class
 
 Public Class ScanningCompleteEventArgs
     Inherits EventArgs
+    ' The transfer error that ended the scan, or Nothing.
+    Public ReadOnly Property Exception As Exception
+
+    Public Sub New(exception As Exception)
+        Me.Exception = exception
+    End Sub
 End Class
 
 Public Class TwainException

@@ -79,6 +79,13 @@ Public Class ScanTests
     End Sub
 
     <Fact>
+    Public Sub TransferErrorShowsTheErrorAndWritesNoPage()
+        IO.File.WriteAllText(IO.Path.Combine(Feed(New Size(300, 200)), "page2.png"), "not an image")
+        Assert.NotEmpty(Start("ScanVB.Tests.exe", feeder).Trim())
+        Assert.Empty(PagesWritten())
+    End Sub
+
+    <Fact>
     Public Sub NoScannerShowsTheTwainMessageAndCloses()
         Dim expected = Assert.Throws(Of TwainDotNet.TwainException)(Sub() Call New TwainDotNet.Twain(Nothing).StartScanning(New TwainDotNet.ScanSettings)).Message
         Assert.Equal(expected, Start("ScanVB.Tests.exe", Nothing).Trim())
